@@ -154,7 +154,6 @@ Public Class ShowMessage
         intY = TextRectangle.Top
         For Each objItem In maryItem
             intX = TextRectangle.Left
-            intLine = 0
             Using brsTitle As New SolidBrush(objItem.TitleColor)
                 g.DrawString(objItem.Title, ItemFont(objItem.TitleFont), brsTitle, intX, intY)
             End Using
