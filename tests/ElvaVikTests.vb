@@ -16,6 +16,27 @@ Public Class ElvaVikTests
         Return mfrmLogin
     End Function
 
+    '--以畫面登入 BPM 伺服器替身(訊息視窗停留最短)
+    Private Function LogIn(ByVal objServer As StubServer, ByVal strPassword As String, ParamArray lines() As String) As login
+        Dim frm As login = OpenLogin({"ServerUrl=" & objServer.Url, "Delay_Show=0.5", "Delay_stay=1", "Delay_Hide=0.5"}.Concat(lines).ToArray())
+        frm.txt_company.Text = "A000"
+        frm.txt_userlogin.Text = "a001"
+        frm.txt_password.Text = strPassword
+        ClickLogin(frm)
+        Return frm
+    End Function
+
+    '--按登入,等讀取視窗的背景工作結束(使用者的訊息迴圈中它自行結束)
+    Private Sub ClickLogin(ByVal frm As login)
+        frm.btn_login.PerformClick()
+        Assert.True(PumpUntil(Function() Not frm.txt_BGWorker.IsBusy))
+    End Sub
+
+    Private Function PopupLines(ByVal frm As login) As String()
+        Dim objPopup As ShowMessage = GetPrivate(frm, "taskbarNotifier1")
+        Return CType(GetPrivate(objPopup, "maryItem"), ArrayList).Cast(Of objItem).Select(Function(o) o.Title & o.ConTent).ToArray()
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
         If mfrmLogin IsNot Nothing Then mfrmLogin.Dispose()
         File.Delete(SettingPath())
@@ -253,5 +274,116 @@ Public Class ElvaVikTests
         Assert.Equal("new", File.ReadAllText(Path.Combine(strDir, "C1.C1Zip.2.dll")))
         Assert.False(File.Exists(Path.Combine(strDir, "LyNew-C1.C1Zip.2.dll")))
         File.Delete(Path.Combine(strDir, "C1.C1Zip.2.dll"))
+    End Sub
+
+    <Fact>
+    Public Sub Login_ToTheServerSavesLocksAndStartsPolling()
+        Using objServer As New StubServer
+            Dim frm As login = LogIn(objServer, "ly", "Delay_Query=60")
+            Assert.Equal("王小明登入成功!", frm.lbl_Msg.Text)
+            Assert.Equal("登出", frm.btn_login.Text)
+            Assert.True(frm.txt_company.ReadOnly AndAlso frm.txt_password.ReadOnly AndAlso frm.txt_ServerUrl.ReadOnly)
+            Assert.False(frm.Visible)
+            Assert.Equal(60000, frm.TM_Query.Interval)
+            Assert.Equal("ly", Decode_password(ReadSettingKey("UserPassword")))
+            Assert.Equal(objServer.Url, ReadSettingKey("ServerUrl"))
+            Assert.Equal("王小明", ReadSettingKey("User_Name").TrimEnd)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Poll_ShowsThePendingItemsAndSetsTheTrayIcon()
+        Using objServer As New StubServer
+            Dim frm As login = LogIn(objServer, "ly")
+            Dim objPopup As ShowMessage = GetPrivate(frm, "taskbarNotifier1")
+            Assert.Equal("王小明", GetPrivate(objPopup, "mstrTitle"))
+            Assert.Equal({"下列的事項等待您去完成", "最新公告+2", "待簽表單+3", "您的工作+1"}, PopupLines(frm))
+            Assert.Equal(IconBytes(Global.ElvaVik.My.Resources.Resources.Msg_ON), IconBytes(frm.txt_icon.Icon))
+            '--計時查詢:沒有新事項時不跳出,有新事項立刻跳出
+            CallPrivate(frm, "TM_Query_Tick", frm.TM_Query, EventArgs.Empty)
+            Assert.Same(objPopup, GetPrivate(frm, "taskbarNotifier1"))
+            objServer.WriteData("items.txt", "A000,a001,4,1")
+            CallPrivate(frm, "TM_Query_Tick", frm.TM_Query, EventArgs.Empty)
+            Assert.NotSame(objPopup, GetPrivate(frm, "taskbarNotifier1"))
+            Assert.Equal({"下列的事項等待您去完成", "最新投票+1"}, PopupLines(frm))
+            '--托盤選單的立即更新總是跳出;沒有待辦時圖示為 Msg_OFF
+            objServer.WriteData("items.txt", "A000,a001,4,0")
+            CallPrivate(frm.ContextMenuStrip1, "OnItemClicked", New ToolStripItemClickedEventArgs(frm.txt_Query))
+            Assert.Equal({"下列的事項等待您去完成", "最新投票+0"}, PopupLines(frm))
+            Assert.Equal(IconBytes(Global.ElvaVik.My.Resources.Resources.Msg_OFF), IconBytes(frm.txt_icon.Icon))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PopupText_OpensTheLoginPageWithAKeyUsableOnce()
+        Dim strBin As String = Path.Combine(Path.GetTempPath(), "xdg" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(strBin)
+        WriteScript(Path.Combine(strBin, "xdg-open"))
+        Environment.SetEnvironmentVariable("PATH", strBin & ":" & Environment.GetEnvironmentVariable("PATH"))
+        Using objServer As New StubServer
+            Dim frm As login = LogIn(objServer, "ly")
+            Dim objCloser As New DialogCloser With {.Answer = DialogResult.Yes}
+            CallPrivate(GetPrivate(frm, "taskbarNotifier1"), "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 50, 60, 0))
+            objCloser.Dispose()
+            Assert.Equal({"直接登入BPM首頁?"}, objCloser.Messages)
+            Dim strUrl As String = ScriptArgs(Path.Combine(strBin, "xdg-open"))
+            Assert.StartsWith(objServer.Url & "/login.aspx?_company=A000&_loginKey=", strUrl)
+            Using objWeb As New Net.WebClient With {.Encoding = Text.Encoding.UTF8}
+                Assert.Contains("王小明", objWeb.DownloadString(strUrl))
+                Dim ex As Net.WebException = Assert.Throws(Of Net.WebException)(Sub() objWeb.DownloadString(strUrl))
+                Assert.Equal(Net.HttpStatusCode.Forbidden, CType(ex.Response, Net.HttpWebResponse).StatusCode)
+            End Using
+        End Using
+        Directory.Delete(strBin, True)
+    End Sub
+
+    <Fact>
+    Public Sub Login_ShowsEachRefusalOfTheServer()
+        Using objServer As New StubServer
+            Dim frm As login = LogIn(objServer, "wrong")
+            Assert.Equal("請確認登入帳號及登入密碼是否正確", frm.lbl_Msg.Text)
+            Assert.Equal("", frm.txt_password.Text)
+            objServer.WriteData("settings.txt", "ClientVersion=2.0.0", "ModuleKeys=8500", "PushMessages=off")
+            frm.txt_password.Text = "ly"
+            ClickLogin(frm)
+            Assert.Equal("此主機 BPM 版本不支援 DorvaLia Push Messages 功能!", frm.lbl_Msg.Text)
+            objServer.WriteData("settings.txt", "ClientVersion=2.0.0", "ModuleKeys=9999", "PushMessages=on")
+            ClickLogin(frm)
+            Assert.Equal("此主機 BPM 系統需先註冊相關模組!", frm.lbl_Msg.Text)
+            Assert.Equal("登入", frm.btn_login.Text)
+            Assert.Equal("", ReadSettingKey("UserPassword"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Login_ToANewerServerStartsTheUpdaterWithItsArgument()
+        Dim strOldDir As String = Environment.CurrentDirectory
+        Environment.CurrentDirectory = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "upd" & Guid.NewGuid.ToString("N"))).FullName
+        Try
+            WriteScript("MelriRo.exe")
+            Using objServer As New StubServer("ClientVersion=2.1.0", "ModuleKeys=8500", "PushMessages=on"), objCloser As New DialogCloser With {.Answer = DialogResult.Yes}
+                LogIn(objServer, "ly")
+                Assert.Equal({"已有新的版本，程式將執行更新，是否繼續執行？"}, objCloser.Messages)
+                Assert.Equal("ElvaVik.exe" & Chr(1) & objServer.Url & "/WebService.asmx" & Chr(1) & "A000", ScriptArgs("MelriRo.exe"))
+                Assert.Equal("ly", Decode_password(ReadSettingKey("UserPassword")))
+            End Using
+        Finally
+            Directory.Delete(Environment.CurrentDirectory, True)
+            Environment.CurrentDirectory = strOldDir
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Query_NewGetCountRisesAndFallsBackToZero()
+        Using objServer As New StubServer
+            gstrCallUrl = objServer.Url & "/WebService.asmx"
+            '--每列為 intClass,Data_Count,NewGet_Count
+            Dim Counts As Func(Of String()) = Function() QueryServerData("A000", "a001").Tables(0).Rows.Cast(Of DataRow).Select(Function(r) String.Join(",", r.ItemArray)).ToArray()
+            Assert.Equal({"0,2,2", "2,3,3", "3,1,1"}, Counts())
+            Assert.Equal({"0,2,0", "2,3,0", "3,1,0"}, Counts())
+            objServer.WriteData("items.txt", "A000,a001,0,5", "A000,a001,2,1")
+            Assert.Equal({"0,5,3", "2,1,0"}, Counts())
+            Assert.Equal({"0,5,0", "2,1,0"}, Counts())
+        End Using
     End Sub
 End Class

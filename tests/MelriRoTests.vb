@@ -28,6 +28,25 @@ Public Class MelriRoTests
         Return dt
     End Function
 
+    <Runtime.InteropServices.DllImport("__Internal")>
+    Private Shared Function mono_runtime_set_main_args(ByVal argc As Integer, ByVal argv() As String) As Integer
+    End Function
+
+    '--以指定的命令列參數開啟 MelriRo(如 My.Application 啟動時),回傳跳出的訊息
+    Private Function RunUpdater(ParamArray args() As String) As List(Of String)
+        Dim aryOld As String() = Environment.GetCommandLineArgs()
+        Dim aryNew As String() = {aryOld(0)}.Concat(args).ToArray()
+        mono_runtime_set_main_args(aryNew.Length, aryNew)
+        Try
+            Using frm As New MelriRo.MelriRo, objCloser As New DialogCloser
+                frm.Show()
+                Return objCloser.Messages
+            End Using
+        Finally
+            mono_runtime_set_main_args(aryOld.Length, aryOld)
+        End Try
+    End Function
+
     Private Function WriteFiles(ByVal dt As DataTable) As List(Of String)
         Using frm As New MelriRo.MelriRo, objCloser As New DialogCloser
             CallPrivate(frm, "SqlToFile", dt)
@@ -64,6 +83,53 @@ Public Class MelriRoTests
             Assert.True(frm.Visible)
             frm.btn_cancel.PerformClick()
             Assert.Equal("-1", frm.gstrServerUrl)
+            Assert.False(frm.Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Update_FromElvaViksArgumentWritesTheFilesAndStartsTheTarget()
+        Using objServer As New StubServer
+            WriteScript("ElvaVik.exe")
+            Assert.Equal({"...線上更新檔案完成..."}, RunUpdater("ElvaVik.exe" & Chr(1) & objServer.Url & "/WebService.asmx" & Chr(1) & "A000"))
+            Assert.Equal("new readme", File.ReadAllText("readme.txt").Trim)
+            Assert.Equal("new help", File.ReadAllText(Path.Combine("doc", "help.txt")).Trim)
+            Assert.Equal("AutoLogin", ScriptArgs("ElvaVik.exe"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Update_StartedAloneTakesTheServerFromSettingRef()
+        Using objServer As New StubServer
+            WriteSettingFile("ServerUrl=" & objServer.Url)
+            Try
+                Assert.Equal({"...線上更新檔案完成..."}, RunUpdater())
+                Assert.Equal("new help", File.ReadAllText(Path.Combine("doc", "help.txt")).Trim)
+            Finally
+                File.Delete(SettingPath())
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Update_WithNoFilesOnTheServerSaysSo()
+        Using objServer As New StubServer, frm As New MelriRo.MelriRo, objCloser As New DialogCloser
+            Directory.Delete(Path.Combine(objServer.DataDir, "update"), True)
+            SetPrivate(frm, "mstrServerUrl", objServer.Url & "/WebService.asmx")
+            CallPrivate(frm, "GetUpdateData")
+            Assert.Equal("找不到更新的檔案，請通知系統管理員！", objCloser.Messages(0))
+            Assert.Equal(-1, GetPrivate(frm, "mintRetVal"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ServerUrl_AcceptsAUrlTheServerAnswers()
+        Using objServer As New StubServer, frm As New ServerUrl, objCloser As New DialogCloser
+            frm.Show()
+            frm.txt_ServerUrl.Text = objServer.Url
+            frm.btn_save.PerformClick()
+            Assert.Empty(objCloser.Messages)
+            Assert.Equal(objServer.Url & "/WebService.asmx", frm.gstrServerUrl)
             Assert.False(frm.Visible)
         End Using
     End Sub

@@ -658,7 +658,12 @@ Public Class login
             strKey = LyGetLoginKey()
             If Val(strKey) < 0 Then Throw New Exception(strKey)
             strUrl &= gstrServerUrl & "/login.aspx?_company=" & gstrCompID & "&_loginKey=" & strKey
-            System.Diagnostics.Process.Start(strUrl)
+            Try
+                System.Diagnostics.Process.Start(strUrl)
+            Catch exStart As System.ComponentModel.Win32Exception
+                '--Mono 的 Process.Start 開不了網址,改由 xdg-open 開啟瀏覽器
+                System.Diagnostics.Process.Start("xdg-open", """" & strUrl & """")
+            End Try
             Me.txt_BGWorker.CancelAsync()
         Catch ex As Exception
             Me.txt_BGWorker.CancelAsync()
