@@ -287,7 +287,7 @@ Public Class ElvaVikTests
             Assert.Equal(60000, frm.TM_Query.Interval)
             Assert.Equal("ly", Decode_password(ReadSettingKey("UserPassword")))
             Assert.Equal(objServer.Url, ReadSettingKey("ServerUrl"))
-            Assert.Equal("王小明", ReadSettingKey("User_Name").TrimEnd)
+            Assert.Equal("王小明", ReadSettingKey("User_Name"))
         End Using
     End Sub
 

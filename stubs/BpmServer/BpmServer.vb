@@ -83,6 +83,7 @@ Module BpmServer
             Case Else
                 Throw New Exception("Unknown operation: " & xmlOp.LocalName)
         End Select
+        Console.WriteLine("  " & xmlOp.LocalName & " -> " & strResult)
         Return Envelope(Sub(w)
                             w.WriteStartElement(xmlOp.LocalName & "Response", cntNs)
                             w.WriteElementString(xmlOp.LocalName & "Result", cntNs, strResult)

@@ -105,6 +105,7 @@ unsigned int GetPrivateProfileStringA(const char *section, const char *key, cons
     int crlf = 0, n, sec, last, at;
     const char *src = def ? def : "";
     size_t len;
+    unsigned int chars;
 
     if (!out || size == 0) return 0;
     path = fix_path(file ? file : "");
@@ -123,7 +124,11 @@ unsigned int GetPrivateProfileStringA(const char *section, const char *key, cons
     memcpy(out, src, len);
     out[len] = '\0';
     if (n > 0) free_lines(lines, n);
-    return (unsigned int)len;
+    /* Mono hands strings over as UTF-8, and the caller cuts its buffer by characters:
+       count the characters, not the bytes. */
+    for (chars = 0; len > 0; len--)
+        if ((out[len - 1] & 0xC0) != 0x80) chars++;
+    return chars;
 }
 
 int WritePrivateProfileStringA(const char *section, const char *key, const char *value,
