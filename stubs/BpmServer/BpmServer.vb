@@ -137,9 +137,9 @@ Module BpmServer
         Return ""
     End Function
 
-    '--依公司、帳號及密碼(明碼)找使用者:{公司,帳號,密碼,姓名}
-    Private Function FindUser(ByVal strComp As String, ByVal strLogin As String, ByVal strPwd As String) As String()
-        Return ReadLines("users.txt").FirstOrDefault(Function(u) u.Length >= 4 AndAlso SameId(u(0), strComp) AndAlso SameId(u(1), strLogin) AndAlso u(2) = strPwd)
+    '--依公司及帳號找使用者,給了密碼(明碼)時也比對密碼:{公司,帳號,密碼,姓名}
+    Private Function FindUser(ByVal strComp As String, ByVal strLogin As String, Optional ByVal strPwd As String = Nothing) As String()
+        Return ReadLines("users.txt").FirstOrDefault(Function(u) u.Length >= 4 AndAlso SameId(u(0), strComp) AndAlso SameId(u(1), strLogin) AndAlso (strPwd Is Nothing OrElse u(2) = strPwd))
     End Function
 
     Private Function SameId(ByVal strA As String, ByVal strB As String) As Boolean
@@ -197,7 +197,7 @@ Module BpmServer
         Dim aryLogin As String() = Nothing
         If mdicLoginKey.TryGetValue(strKey, aryLogin) AndAlso SameId(aryLogin(0), strComp) Then
             mdicLoginKey.Remove(strKey)
-            Dim aryUser As String() = ReadLines("users.txt").FirstOrDefault(Function(u) u.Length >= 4 AndAlso SameId(u(0), aryLogin(0)) AndAlso SameId(u(1), aryLogin(1)))
+            Dim aryUser As String() = FindUser(aryLogin(0), aryLogin(1))
             Dim strName As String = Security.SecurityElement.Escape(If(aryUser Is Nothing, aryLogin(1), aryUser(3)))
             Send(objContext, 200, "text/html; charset=utf-8", Encoding.UTF8.GetBytes(
                  "<html><head><meta charset=""utf-8""><title>BPM</title></head><body><h1>BPM 首頁</h1><p>" & strName & " 您好,已登入 " & Security.SecurityElement.Escape(strComp) & "。</p></body></html>"))
