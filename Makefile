@@ -8,7 +8,7 @@ SHELL := /bin/bash
 BIN := bin
 PORT := 8090
 LISTENS = (exec 3<>/dev/tcp/127.0.0.1/$(PORT)) 2>/dev/null
-RUN := MONO_IOMAP=all $(if $(DISPLAY),,xvfb-run -a) mono
+RUN := MONO_IOMAP=all FONTCONFIG_FILE=$(CURDIR)/stubs/fonts/fonts.conf $(if $(DISPLAY),,xvfb-run -a) mono
 
 all:
 	dotnet build tests/Tests.vbproj -c Release
