@@ -339,7 +339,7 @@ Public Class login
                 My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\Software\Microsoft\Windows\CurrentVersion\Run", "ElvaVik", Application.ExecutablePath)
             Else
                 Using myRegistry = My.Computer.Registry.LocalMachine.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True)
-                    myRegistry.DeleteValue("ElvaVik")
+                    myRegistry.DeleteValue("ElvaVik", False)
                 End Using
             End If
             gblnAutoRun = txt_AutoRun.Checked
@@ -430,7 +430,7 @@ Public Class login
                 Me.txt_BGWorker.CancelAsync()
             End If
         Catch ex As Exception
-
+            Me.Show()
             Me.txt_BGWorker.CancelAsync()
             intRet = -1
         End Try

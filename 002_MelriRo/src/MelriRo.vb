@@ -145,8 +145,9 @@ ExitProc:
 
                     Try
                         fs = New IO.FileStream(sPath + strFileNm, FileMode.Create)
-                        fs.Write(bteDatatmp, 0, bteDatatmp.Length)
-                        fs.Close()
+                        Using fs
+                            fs.Write(bteDatatmp, 0, bteDatatmp.Length)
+                        End Using
                     Catch ex As Exception
                         MessageBox.Show(strFileNm + " 檔更新失敗...", "", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         Exit Sub

@@ -10,7 +10,7 @@ Public Class ServerUrl
         dataService = New localhost.WebService
         Dim strRtn As String = ""
         Try
-            strServerUrl = txt_ServerUrl.Text
+            strServerUrl = txt_ServerUrl.Text.Trim()
             If strServerUrl.Trim().EndsWith("/") = False Then
                 strServerUrl += "/"
             End If
