@@ -126,7 +126,7 @@ Public Class login
                 End If
             End If
             gblnAutoLogin = txt_AutoLogin.Checked
-            mobjIni.SetIniSectionKey("Setting", "AutoLogin", If(gblnAutoLogin = True, "1", "0"), gstrSetPath)
+            mobjIni.SetIniSectionKey(gstrSetSession, "AutoLogin", If(gblnAutoLogin = True, "1", "0"), gstrSetPath)
         Catch ex As Exception
 
         End Try
@@ -286,7 +286,7 @@ Public Class login
         Me.Icon = My.Resources.Msg_ON
         Me.Text = "DorvaLia Push Messages"
         '
-        mintMode = Val("2.0.0".Substring(0, 1))
+        mintMode = Val(gstrVer.Substring(0, 1))
         '--表單語系
         SetLoginForm()
 
@@ -316,7 +316,7 @@ Public Class login
         txt_Delay_Show.Text = gdecDelayShow
         txt_Delay_Stay.Text = gdecDelayStay
         txt_Delay_Hide.Text = gdecDelayHide
-        lbl_ver.Text = "版本：Ver " & "2.0.0"
+        lbl_ver.Text = "版本：Ver " & gstrVer
         lbl_Contect.Text = "DorvaLia Push Messages " & vbCrLf & "簡單又快速的商務訊息通知 "
         lbl_Copyright.Text = "Copyright 2013 Example Software Inc. 版權所有"
         '--線上更新特殊檔案修正
@@ -343,7 +343,7 @@ Public Class login
                 End Using
             End If
             gblnAutoRun = txt_AutoRun.Checked
-            mobjIni.SetIniSectionKey("Setting", "AutoRun", If(gblnAutoRun = True, "1", "0"), gstrSetPath)
+            mobjIni.SetIniSectionKey(gstrSetSession, "AutoRun", If(gblnAutoRun = True, "1", "0"), gstrSetPath)
         Catch ex As Exception
 
         End Try
@@ -475,7 +475,7 @@ Public Class login
         txt_Query.Enabled = False
         lbl_Msg.Text = ""
         gstrPassword = ""
-        mobjIni.SetIniSectionKey("Setting", "UserPassword", gstrPassword, gstrSetPath)
+        mobjIni.SetIniSectionKey(gstrSetSession, "UserPassword", gstrPassword, gstrSetPath)
         txt_password.Text = ""
         txt_icon.Icon = My.Resources.Msg_OFF
         ReShowSetting()
@@ -793,21 +793,21 @@ Public Class login
             '--設置檔路徑
             gstrSetPath = Application.StartupPath
             If Not gstrSetPath.EndsWith("\") Then gstrSetPath &= "\"
-            gstrSetPath &= "Setting.ref"
+            gstrSetPath &= gstrSetFileName
 
-            gstrServerUrl = mobjIni.GetIniSectionKey("Setting", "ServerUrl", gstrSetPath)
-            gdecDelayShow = Val(mobjIni.GetIniSectionKey("Setting", "Delay_Show", gstrSetPath))
-            gdecDelayStay = Val(mobjIni.GetIniSectionKey("Setting", "Delay_stay", gstrSetPath))
-            gdecDelayHide = Val(mobjIni.GetIniSectionKey("Setting", "Delay_Hide", gstrSetPath))
-            gdecDelayQuery = Val(mobjIni.GetIniSectionKey("Setting", "Delay_Query", gstrSetPath))
+            gstrServerUrl = mobjIni.GetIniSectionKey(gstrSetSession, "ServerUrl", gstrSetPath)
+            gdecDelayShow = Val(mobjIni.GetIniSectionKey(gstrSetSession, "Delay_Show", gstrSetPath))
+            gdecDelayStay = Val(mobjIni.GetIniSectionKey(gstrSetSession, "Delay_stay", gstrSetPath))
+            gdecDelayHide = Val(mobjIni.GetIniSectionKey(gstrSetSession, "Delay_Hide", gstrSetPath))
+            gdecDelayQuery = Val(mobjIni.GetIniSectionKey(gstrSetSession, "Delay_Query", gstrSetPath))
 
-            gstrLogin = mobjIni.GetIniSectionKey("Setting", "UserLogin", gstrSetPath)
-            gstrPassword = mobjIni.GetIniSectionKey("Setting", "UserPassword", gstrSetPath)
-            gblnAutoRun = If(Val(mobjIni.GetIniSectionKey("Setting", "AutoRun", gstrSetPath).Trim) = 0, False, True)
-            gblnAutoLogin = If(Val(mobjIni.GetIniSectionKey("Setting", "AutoLogin", gstrSetPath).Trim) = 0, False, True)
-            gstrUserName = mobjIni.GetIniSectionKey("Setting", "User_Name", gstrSetPath)
-            gstrCompID = mobjIni.GetIniSectionKey("Setting", "UserCompID", gstrSetPath)
-            gintDelayAlert = Val(mobjIni.GetIniSectionKey("Setting", "Delay_Alert", gstrSetPath))
+            gstrLogin = mobjIni.GetIniSectionKey(gstrSetSession, "UserLogin", gstrSetPath)
+            gstrPassword = mobjIni.GetIniSectionKey(gstrSetSession, "UserPassword", gstrSetPath)
+            gblnAutoRun = If(Val(mobjIni.GetIniSectionKey(gstrSetSession, "AutoRun", gstrSetPath).Trim) = 0, False, True)
+            gblnAutoLogin = If(Val(mobjIni.GetIniSectionKey(gstrSetSession, "AutoLogin", gstrSetPath).Trim) = 0, False, True)
+            gstrUserName = mobjIni.GetIniSectionKey(gstrSetSession, "User_Name", gstrSetPath)
+            gstrCompID = mobjIni.GetIniSectionKey(gstrSetSession, "UserCompID", gstrSetPath)
+            gintDelayAlert = Val(mobjIni.GetIniSectionKey(gstrSetSession, "Delay_Alert", gstrSetPath))
 
         Catch ex As Exception
 
@@ -816,19 +816,19 @@ Public Class login
 
     '--寫入設置檔
     Private Sub WriteSetting()
-        mobjIni.SetIniSectionKey("Setting", "ServerUrl", gstrServerUrl, gstrSetPath)
-        mobjIni.SetIniSectionKey("Setting", "Delay_Show", gdecDelayShow, gstrSetPath)
-        mobjIni.SetIniSectionKey("Setting", "Delay_stay", gdecDelayStay, gstrSetPath)
-        mobjIni.SetIniSectionKey("Setting", "Delay_Hide", gdecDelayHide, gstrSetPath)
-        mobjIni.SetIniSectionKey("Setting", "Delay_Query", gdecDelayQuery, gstrSetPath)
+        mobjIni.SetIniSectionKey(gstrSetSession, "ServerUrl", gstrServerUrl, gstrSetPath)
+        mobjIni.SetIniSectionKey(gstrSetSession, "Delay_Show", gdecDelayShow, gstrSetPath)
+        mobjIni.SetIniSectionKey(gstrSetSession, "Delay_stay", gdecDelayStay, gstrSetPath)
+        mobjIni.SetIniSectionKey(gstrSetSession, "Delay_Hide", gdecDelayHide, gstrSetPath)
+        mobjIni.SetIniSectionKey(gstrSetSession, "Delay_Query", gdecDelayQuery, gstrSetPath)
 
-        mobjIni.SetIniSectionKey("Setting", "UserLogin", gstrLogin, gstrSetPath)
-        mobjIni.SetIniSectionKey("Setting", "UserPassword", gstrPassword, gstrSetPath)
-        mobjIni.SetIniSectionKey("Setting", "AutoRun", If(gblnAutoRun = True, "1", "0"), gstrSetPath)
-        mobjIni.SetIniSectionKey("Setting", "AutoLogin", If(gblnAutoLogin = True, "1", "0"), gstrSetPath)
-        mobjIni.SetIniSectionKey("Setting", "User_Name", gstrUserName, gstrSetPath)
-        mobjIni.SetIniSectionKey("Setting", "UserCompID", gstrCompID, gstrSetPath)
-        mobjIni.SetIniSectionKey("Setting", "Delay_Alert", gintDelayAlert, gstrSetPath)
+        mobjIni.SetIniSectionKey(gstrSetSession, "UserLogin", gstrLogin, gstrSetPath)
+        mobjIni.SetIniSectionKey(gstrSetSession, "UserPassword", gstrPassword, gstrSetPath)
+        mobjIni.SetIniSectionKey(gstrSetSession, "AutoRun", If(gblnAutoRun = True, "1", "0"), gstrSetPath)
+        mobjIni.SetIniSectionKey(gstrSetSession, "AutoLogin", If(gblnAutoLogin = True, "1", "0"), gstrSetPath)
+        mobjIni.SetIniSectionKey(gstrSetSession, "User_Name", gstrUserName, gstrSetPath)
+        mobjIni.SetIniSectionKey(gstrSetSession, "UserCompID", gstrCompID, gstrSetPath)
+        mobjIni.SetIniSectionKey(gstrSetSession, "Delay_Alert", gintDelayAlert, gstrSetPath)
     End Sub
 #End Region
 

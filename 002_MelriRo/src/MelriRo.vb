@@ -257,7 +257,7 @@ ExitProc:
             Next
 
             If i > cntPageSize Then
-                MsgBox("請關閉LyBPM Push Messages相關程式後，重新啟動 MelriRo 進行程式線上更新！")
+                MsgBox("請關閉" & cntsoftFullName & "相關程式後，重新啟動 " & cntFileNm & " 進行程式線上更新！")
                 Return False
             End If
 
