@@ -55,16 +55,14 @@ Friend Module CommonModule
     End Function
     '查询Query返回的DataSet类型的数据
     Function QueryServerData(ByVal vstrCompID As String, ByVal vstrUserID As String) As DataSet
-        Dim blnret As Integer = 0
         Dim gobjService As New localhost.WebService
         Dim dbsKey As New DataSet
         '----------------------------------
         Try
             System.Windows.Forms.Application.DoEvents()
             gobjService.Url = gstrCallUrl
-            blnret = gobjService.LyGetQueryData(gstrDocKey, vstrCompID, vstrUserID, dbsKey)
+            gobjService.LyGetQueryData(gstrDocKey, vstrCompID, vstrUserID, dbsKey)
         Catch ex As Exception
-            blnret = -1
         End Try
         Return dbsKey
     End Function

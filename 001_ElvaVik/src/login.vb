@@ -29,15 +29,13 @@ Public Class login
     '-載入
     Private Sub login_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim blnAutoLogin As Boolean = False
-        Dim strTempKey As String = ""
-        Dim intRet As Integer = 0
         Dim strArr() As String
         Try
             SettingForm()
             '----
             strArr = Environment.GetCommandLineArgs
             If strArr.Length > 1 Then
-                If strArr(1).Trim.ToLower = "AutoLogin".Trim.ToLower Then blnAutoLogin = True
+                If strArr(1).Trim.ToLower = "autologin" Then blnAutoLogin = True
             End If
             LySetServerUrl()
             If mintMode = 2 AndAlso gstrCompID = "A000" Then
@@ -210,8 +208,6 @@ Public Class login
             MsgBox(lbl_Delay_Query.Text & "必需介於(30~86400)")
             Exit Sub
         End If
-        Dim intRet As Integer = 0
-        Dim strTemp As String = ""
         gdecDelayQuery = Val(txt_Delay_Query.Text)
         gdecDelayShow = Val(txt_Delay_Show.Text)
         gdecDelayStay = Val(txt_Delay_Stay.Text)
@@ -444,7 +440,7 @@ Public Class login
             TM_Query.Stop()
             '15分=15*60*1000 15分*60秒*毫秒
             mintLimitSec = 15 * gintDelayAlert * 60 * 1000
-            TM_Query.Interval = CDec(gdecDelayQuery) * 1000
+            TM_Query.Interval = gdecDelayQuery * 1000
             TM_Query.Start()
             HideForm()
         Catch ex As Exception
@@ -622,9 +618,9 @@ Public Class login
                         taskbarNotifier1.TextRectangle = New Rectangle(10, 53, 183, 185)
                 End Select
                 '秒數 * 1000
-                intTimeShow = CDec(gdecDelayShow) * 1000
-                intTimeStay = CDec(gdecDelayStay) * 1000
-                intTimeHide = CDec(gdecDelayHide) * 1000
+                intTimeShow = gdecDelayShow * 1000
+                intTimeStay = gdecDelayStay * 1000
+                intTimeHide = gdecDelayHide * 1000
 
                 With taskbarNotifier1
                     '--內文可點擊
@@ -634,7 +630,7 @@ Public Class login
                     '上線重顯
                     .ReShowOnMouseOver = True
 
-                    .Show(gstrUserName, aryItem, Integer.Parse(intTimeShow), Integer.Parse(intTimeStay), Integer.Parse(intTimeHide))
+                    .Show(gstrUserName, aryItem, intTimeShow, intTimeStay, intTimeHide)
                     '---建立視窗，顯示完後 關閉
                 End With
                 TM_Query.Stop()
@@ -747,7 +743,6 @@ Public Class login
             mblnHasUpdate = False
             strArr = mstrSpecialNm.Split(",")
             strAppPath = My.Application.Info.DirectoryPath
-            mblnHasUpdate = False
             For Each p In System.Diagnostics.Process.GetProcesses()
                 If p.ProcessName.ToLower = "melriro" Then
                     System.Threading.Thread.Sleep(1000)
