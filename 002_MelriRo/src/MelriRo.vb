@@ -95,9 +95,8 @@ ExitProc:
         Dim strFileNm As String
         Dim sarrSpecialFile() As String
         Dim j As Integer
-        Dim sSpeFile, sExeFile, sPath As String
+        Dim sSpeFile, sPath As String
         Dim bteDatatmp() As Byte
-        Dim fs As IO.FileStream
 
         Try
             lbl_Msg.Text = "資料更新中..."                 '載入資料時顯示的訊息  
@@ -144,8 +143,7 @@ ExitProc:
                     End If
 
                     Try
-                        fs = New IO.FileStream(sPath + strFileNm, FileMode.Create)
-                        Using fs
+                        Using fs As New IO.FileStream(sPath + strFileNm, FileMode.Create)
                             fs.Write(bteDatatmp, 0, bteDatatmp.Length)
                         End Using
                     Catch ex As Exception
@@ -193,8 +191,6 @@ ExitProc:
     Private Sub GetUpdateData()
 
         Dim strResult As String = ""
-        Dim intRetVal As Short = 0
-        Dim intFileSeq As Integer = 0
         Dim ws As New localhost.WebService
         Dim dsData As New DataSet
         Try
@@ -218,8 +214,7 @@ ExitProc:
             Me.Update()
 
         Catch ex As Exception
-            intRetVal = -1
-            mintRetVal = intRetVal
+            mintRetVal = -1
             strResult &= ex.Message
             MessageBox.Show(strResult, "", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

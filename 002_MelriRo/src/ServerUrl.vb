@@ -8,16 +8,15 @@ Public Class ServerUrl
         Dim blnErrFlag As Boolean = False
 
         dataService = New localhost.WebService
-        Dim strRtn As String = ""
         Try
             strServerUrl = txt_ServerUrl.Text.Trim()
-            If strServerUrl.Trim().EndsWith("/") = False Then
+            If strServerUrl.EndsWith("/") = False Then
                 strServerUrl += "/"
             End If
             strServerUrl += Me.gstrServerFile
             Try
                 dataService.Url = strServerUrl
-                strRtn = dataService.CheckLogin(gstrDocKey, "A000", "a001", "ly", "", 0)
+                dataService.CheckLogin(gstrDocKey, "A000", "a001", "ly", "", 0)
                 ' Reaching here only means CheckLogin didn't throw; its returned text is not
                 ' examined.
                 gstrServerUrl = strServerUrl
