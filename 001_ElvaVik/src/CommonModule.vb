@@ -36,13 +36,13 @@ Friend Module CommonModule
     '检查登录
     Function LyCommonCheckLogin(ByVal vstrCompID As String, ByVal vstrUserID As String, ByVal vstrPassWord As String) As Integer
         LyCommonCheckLogin = 0
-        Dim gobjService As New localhost.WebService
+        Dim objService As New localhost.WebService
         Dim strret As String = ""
         '----------------------------------
         Try
             System.Windows.Forms.Application.DoEvents()
-            gobjService.Url = gstrCallUrl
-            strret = gobjService.CheckLogin(gstrDocKey, vstrCompID, vstrUserID, vstrPassWord, gstrVer, CInt(gstrSoftkind), gstrPassWordKey)
+            objService.Url = gstrCallUrl
+            strret = objService.CheckLogin(gstrDocKey, vstrCompID, vstrUserID, vstrPassWord, gstrVer, CInt(gstrSoftkind), gstrPassWordKey)
             If Val(strret) < 0 Then
                 LyCommonCheckLogin = CInt(Val(strret))
                 Exit Function
@@ -55,16 +55,16 @@ Friend Module CommonModule
     End Function
     '查询Query返回的DataSet类型的数据
     Function QueryServerData(ByVal vstrCompID As String, ByVal vstrUserID As String) As DataSet
-        Dim gobjService As New localhost.WebService
-        Dim dbsKey As New DataSet
+        Dim objService As New localhost.WebService
+        Dim dsData As New DataSet
         '----------------------------------
         Try
             System.Windows.Forms.Application.DoEvents()
-            gobjService.Url = gstrCallUrl
-            gobjService.LyGetQueryData(gstrDocKey, vstrCompID, vstrUserID, dbsKey)
+            objService.Url = gstrCallUrl
+            objService.LyGetQueryData(gstrDocKey, vstrCompID, vstrUserID, dsData)
         Catch ex As Exception
         End Try
-        Return dbsKey
+        Return dsData
     End Function
     Sub LySetServerUrl()
         If gstrServerUrl <> "" Then
@@ -75,18 +75,18 @@ Friend Module CommonModule
     End Sub
     '获取LOGIN用的KEY
     Function LyGetLoginKey() As String
-        Dim dpk As String = ""
-        Dim ws1 As New localhost.WebService
+        Dim strLoginKey As String = ""
+        Dim objService As New localhost.WebService
         '--------------
         Try
             System.Windows.Forms.Application.DoEvents()
-            ws1.Url = gstrCallUrl
-            dpk = ws1.LyGetLoginKey(gstrDocKey, gstrCompID, gstrLogin, gstrPassword, gstrPassWordKey)
-            dpk = Encrypt_StringForMsg(dpk, False, gstrPassWordKey)
+            objService.Url = gstrCallUrl
+            strLoginKey = objService.LyGetLoginKey(gstrDocKey, gstrCompID, gstrLogin, gstrPassword, gstrPassWordKey)
+            strLoginKey = Encrypt_StringForMsg(strLoginKey, False, gstrPassWordKey)
         Catch ex As Exception
-            dpk = "-1"
+            strLoginKey = "-1"
         End Try
-        Return dpk
+        Return strLoginKey
     End Function
     Public Function Encode_password(ByVal strPw As String) As String
 

@@ -7,8 +7,8 @@ Public Class login
     Private Const mstrSpecialNm As String = "melriro.exe,C1.C1Zip.2.dll"
     Dim WithEvents taskbarNotifier1 As ShowMessage
     Dim mblnLogin As Boolean = False '登入成功
-    Dim mintTotalSec As Integer = 0 '累積秒數
-    Dim mintLimitSec As Integer = 0 '限制最低秒數
+    Dim mintTotalMSec As Integer = 0 '累積毫秒數
+    Dim mintLimitMSec As Integer = 0 '限制最低毫秒數
     '----
     Dim mstrShowWaitMsg As String = "連線取得資料中，請稍後！"
     '--系統設置檔案處理物件
@@ -439,7 +439,7 @@ Public Class login
 
             TM_Query.Stop()
             '15分=15*60*1000 15分*60秒*毫秒
-            mintLimitSec = 15 * gintDelayAlert * 60 * 1000
+            mintLimitMSec = 15 * gintDelayAlert * 60 * 1000
             TM_Query.Interval = gdecDelayQuery * 1000
             TM_Query.Start()
             HideForm()
@@ -527,8 +527,8 @@ Public Class login
         Try
             Dim ds As DataSet
             ds = QueryServerData(gstrCompID, gstrLogin)
-            '累計秒數
-            mintTotalSec += TM_Query.Interval
+            '累計毫秒數
+            mintTotalMSec += TM_Query.Interval
             Dim dt As DataTable = ds.Tables(0)
             If dt IsNot Nothing AndAlso dt.Rows.Count > 0 Then
                 objItem.Title = "下列的事項等待您去完成"
@@ -566,7 +566,7 @@ Public Class login
                     aryItem.Add(objItem)
                 Next
                 '--超過提醒時間且仍有資料時顯示視窗
-                If vblnShowForm = False AndAlso blnHasData AndAlso mintLimitSec > 0 AndAlso mintTotalSec > mintLimitSec Then
+                If vblnShowForm = False AndAlso blnHasData AndAlso mintLimitMSec > 0 AndAlso mintTotalMSec > mintLimitMSec Then
                     vblnShowForm = True
                 End If
                 If vblnShowForm = True Then
@@ -634,7 +634,7 @@ Public Class login
                     '---建立視窗，顯示完後 關閉
                 End With
                 TM_Query.Stop()
-                mintTotalSec = 0
+                mintTotalMSec = 0
             End If
         Catch ex As Exception
 
@@ -735,22 +735,22 @@ Public Class login
     '--如果有更新程式，檢查
     Private Sub UpdateSpecialFile()
         Dim p As Process
-        Dim mblnHasUpdate As Boolean
+        Dim blnHasUpdate As Boolean
         Dim strArr() As String
         Dim strAppPath As String
         Dim intPoint As Integer
         Try
-            mblnHasUpdate = False
+            blnHasUpdate = False
             strArr = mstrSpecialNm.Split(",")
             strAppPath = My.Application.Info.DirectoryPath
             For Each p In System.Diagnostics.Process.GetProcesses()
                 If p.ProcessName.ToLower = "melriro" Then
                     System.Threading.Thread.Sleep(1000)
-                    mblnHasUpdate = True
+                    blnHasUpdate = True
                 End If
             Next
 
-            If mblnHasUpdate Then
+            If blnHasUpdate Then
                 For Each p In System.Diagnostics.Process.GetProcesses()
                     '進入更新中應檢核尚未完成
                     If p.ProcessName.ToLower = "melriro" Then

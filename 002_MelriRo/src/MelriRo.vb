@@ -7,7 +7,7 @@ Public Class MelriRo
     Private Const cntsoftName As String = "ElvaVik"
     Private Const cntsoftFullName As String = "LyBPM Push Messages"
     Private Const cntSpecialNm As String = "melriRo.exe"
-    Private Const cntPageSize As Integer = 10
+    Private Const cntWaitTries As Integer = 10
 
     Private Const gstrDocKey As String = "8500"
     Private Const gstrSetFileName As String = "Setting.ref"
@@ -27,7 +27,7 @@ Public Class MelriRo
         Dim strArgs() As String
         Try
             strArgs = System.Environment.GetCommandLineArgs()
-            Dim strWkTemp As String = ""
+            Dim strSetPath As String = ""
 
             If strArgs.Length > 1 Then
                 mstrArgs = strArgs(1)
@@ -37,11 +37,11 @@ Public Class MelriRo
                 mstrCompID = temparg(2)
             Else
                 Dim ini As New IniClass
-                strWkTemp = Application.StartupPath
-                If Not strWkTemp.EndsWith("\") Then strWkTemp += "\"
-                strWkTemp += gstrSetFileName
+                strSetPath = Application.StartupPath
+                If Not strSetPath.EndsWith("\") Then strSetPath += "\"
+                strSetPath += gstrSetFileName
 
-                mstrServerUrl = ini.GetIniSectionKey(gstrSetSession, "ServerUrl", strWkTemp)
+                mstrServerUrl = ini.GetIniSectionKey(gstrSetSession, "ServerUrl", strSetPath)
                 If mstrServerUrl.Trim = "" Then
                     Dim frm As New ServerUrl
                     frm.ShowDialog()
@@ -223,26 +223,26 @@ ExitProc:
 
     Private Function CheckSoft() As Boolean
         Dim i As Integer
-        Dim blnStadBy As Boolean
+        Dim blnRunning As Boolean
 
         Try
             lbl_Msg.Text = "更新程式檢查中..."             '載入資料時顯示的訊息  
 
             Me.Update()
-            pgb_Msg.Maximum = cntPageSize
+            pgb_Msg.Maximum = cntWaitTries
 
-            For i = 1 To cntPageSize
+            For i = 1 To cntWaitTries
 
-                blnStadBy = False
+                blnRunning = False
                 For Each ptc As Process In Process.GetProcesses
                     If ptc.ProcessName.ToLower = cntsoftName.ToLower Then
                         System.Threading.Thread.Sleep(2000)
-                        blnStadBy = True
+                        blnRunning = True
                         Exit For
                     End If
                 Next
 
-                If blnStadBy = False Then Exit For
+                If blnRunning = False Then Exit For
 
                 Application.DoEvents()                      '加上此語法以確保執行結果
 
@@ -251,7 +251,7 @@ ExitProc:
                 Me.Update()                                 '執行this'免訊息顯示不全
             Next
 
-            If i > cntPageSize Then
+            If i > cntWaitTries Then
                 MsgBox("請關閉" & cntsoftFullName & "相關程式後，重新啟動 " & cntFileNm & " 進行程式線上更新！")
                 Return False
             End If
