@@ -114,18 +114,15 @@ Public Class IniClass
     End Function
     ''' <param name="sIniFileName">INI文件全路径</param>
     Public Sub DeleteSection(ByVal sSection As String, ByVal sIniFileName As String)
-        Dim n As Integer
-
         ' A null key name removes the whole section with all its keys.
-        n = WritePrivateProfileString(sSection, vbNullString, vbNullString, sIniFileName)
+        WritePrivateProfileString(sSection, vbNullString, vbNullString, sIniFileName)
     End Sub
     ''' <param name="sSection">节名称</param>
     ''' <param name="sKey">关键字名称</param>
     ''' <param name="sIniFileName">INI文件全路径</param>
     Public Sub DeleteSectionKey(ByVal sSection As String, ByVal sKey As String, ByVal sIniFileName As String)
-        Dim n As Integer
         ' A null value removes only this key.
-        n = WritePrivateProfileString(sSection, sKey, vbNullString, sIniFileName)
+        WritePrivateProfileString(sSection, sKey, vbNullString, sIniFileName)
 
     End Sub
 End Class
